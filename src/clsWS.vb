@@ -44,7 +44,8 @@ Public Class clsWS
     ReadOnly Property Url() As String
         Get
             Try
-                Return cPN.GetIni("Impex", "MobilPC_WSUrl").ToString
+                ' Unset gives Nothing, so the proxy keeps its address from My.Settings.
+                Return c_str(cPN.GetIni("Impex", "MobilPC_WSUrl"))
             Catch ex As Exception
                 MsgErr(ex)
             End Try

@@ -75,6 +75,14 @@ Module modRechStr
             Return 0
         End Try
     End Function
+
+    Public Function c_bool(v) As Boolean
+        Try
+            Return CBool(v)
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
     ''' <summary>
     ''' Cuts the first token off sText and leaves the trimmed rest in sText. For example, "a;b ;c"
     ''' with ";" returns "a" and leaves "b ;c". Without a separator the whole text is returned and
