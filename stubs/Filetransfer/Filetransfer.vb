@@ -56,7 +56,7 @@ Public Module Filetransfer
             ctx.Response.StatusCode = 200
         Catch ex As Exception
             sXml = "<soap:Fault><faultcode>soap:" & If(TypeOf ex Is NotSupportedException, "Client", "Server") &
-                "</faultcode><faultstring>" & SecurityElement.Escape(ex.Message) & "</faultstring></soap:Fault>"
+                "</faultcode><faultstring>" & SecurityElement.Escape(ex.Message) & "</faultstring><detail /></soap:Fault>"
             ctx.Response.StatusCode = 500
         End Try
         Dim bytes() As Byte = Text.Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""" &
