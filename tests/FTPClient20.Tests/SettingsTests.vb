@@ -84,6 +84,11 @@ Public Class SettingsTests
     Public Sub IniFile_GivesPathsAndOpensBothDatabases()
         Assert.Equal(Work, cPN.af_GetIniItem("system", "PROGRAMMPFAD"))
         Assert.Equal("", cPN.af_GetIniItem("System", "Fehlt"))
+        Assert.Equal(254, cPN.af_GetIniItem("Test", "Lang").Length)
+        Dim soll As Reflection.MethodInfo = GetType(clsPN).GetMethod("Get_SollDBFullName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.Equal(Path.Combine(Root, "db") & "\BlgEinst.mdb", soll.Invoke(cPN, {"BlgEinst.mdb"}))
+        Assert.Equal(Path.Combine(Root, "daten") & "\Lager.mdb", soll.Invoke(cPN, {"Lager.mdb"}))
+        Assert.Equal(Work & "\hwini.mdb", soll.Invoke(cPN, {"hwini.mdb"}))
         Assert.Equal(Work & "\", cPN.PathApp)
         Assert.Equal(Root & "\Temp\", cPN.PathTemp)
         ' BlgEinst.mdb lies only in the folder that [Datenbanken] names, not in Datenpfad.

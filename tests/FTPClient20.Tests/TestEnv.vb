@@ -25,8 +25,8 @@ Friend Module TestEnv
             For Each sDir As String In {"work/c:/pns2000/temp", "work/D:/Temp", "db"}
                 Directory.CreateDirectory(Path.Combine(Root, sDir))
             Next
-            File.WriteAllText(Path.Combine(Work, "hw2000.ini"), "[System]" & vbLf & "Programmpfad=" & Work & vbLf & "Datenpfad=" & Work & vbLf &
-                "[Datenbanken]" & vbLf & "BlgEinst.mdb=" & Path.Combine(Root, "db") & vbLf)
+            File.WriteAllText(Path.Combine(Work, "hw2000.ini"), "[System]" & vbLf & "Programmpfad=" & Work & vbLf & "Datenpfad=" & Path.Combine(Root, "daten") & vbLf &
+                "[Datenbanken]" & vbLf & "BlgEinst.mdb=" & Path.Combine(Root, "db") & vbLf & "[Test]" & vbLf & "Lang=" & New String("x"c, 300) & vbLf)
             Sql(Path.Combine(Work, "hwini.mdb"), File.ReadAllText(Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "db", "hwini.sql")))
             Sql(Path.Combine(Root, "db", "BlgEinst.mdb"), File.ReadAllText(Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "db", "BlgEinst.sql")))
             Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
