@@ -6,9 +6,7 @@ Imports Mono.Data.Sqlite
 Namespace dao
 
     Public Enum RecordsetTypeEnum
-        dbOpenTable = 1
         dbOpenDynaset = 2
-        dbOpenSnapshot = 4
     End Enum
 
     Public Enum UpdateTypeEnum
