@@ -28,9 +28,10 @@ Friend Module DartSampleUtils
                     ' OpenOrCreate does not truncate the file, and seeking to the end makes each
                     ' write an append.
                     stream = New System.IO.FileStream(Filename, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite)
-                    stream.Seek(0, System.IO.SeekOrigin.End)
-                    stream.Write(System.Text.Encoding.Default.GetBytes(Item.ToCharArray), 0, System.Text.Encoding.ASCII.GetByteCount(Item.ToCharArray))
-                    stream.Close()
+                    Using stream
+                        stream.Seek(0, System.IO.SeekOrigin.End)
+                        stream.Write(System.Text.Encoding.Default.GetBytes(Item.ToCharArray), 0, System.Text.Encoding.Default.GetByteCount(Item.ToCharArray))
+                    End Using
 
                     tries = 0
                 Catch ex As Exception
@@ -88,6 +89,7 @@ Friend Module DartSampleUtils
             regkey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Dart\Sample Applications\" & ApplicationName)
 
             regkey.SetValue(Keyname, Value)
+            regkey.Close()
 
         Catch
             'Don't raise error in case of problems with registry
@@ -101,6 +103,7 @@ Friend Module DartSampleUtils
             regkey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Dart\Sample Applications\" & ApplicationName)
 
             regkey.SetValue(Keyname, Value)
+            regkey.Close()
 
         Catch
             'Don't raise error in case of problems with registry
@@ -116,6 +119,7 @@ Friend Module DartSampleUtils
 
             ' DefVal is returned when the value name is absent.
             GetDartSampleSettingAsObject = regkey.GetValue(Keyname, DefVal)
+            regkey.Close()
 
         Catch
             GetDartSampleSettingAsObject = DefVal
@@ -129,6 +133,7 @@ Friend Module DartSampleUtils
             regkey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Dart\Sample Applications\" & ApplicationName)
 
             GetDartSampleSetting = CType(regkey.GetValue(Keyname, DefVal), String)
+            regkey.Close()
 
         Catch
             GetDartSampleSetting = DefVal

@@ -24,7 +24,7 @@ Public Class clsMobil
             Try
                 PCPath = c_str(cPN.GetIni("Impex", "MobilPC_PCDatenpfad"))
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -34,14 +34,14 @@ Public Class clsMobil
             Try
                 eventSendenEmpfangen = c_int(cPN.GetIni("Impex", "MobilPC_eventGesendetEmpfangen")) <> 0
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
         Set(ByVal value As Boolean)
             Try
                 ret = cPN.SetIni("Impex", "MobilPC_eventGesendetEmpfangen", value)
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Set
     End Property
@@ -57,7 +57,7 @@ Public Class clsMobil
                     ClientIntervall = c_int(cPN.GetIni("Impex", "MobilPC_FTPClientIntervall")) * 60000  ' minuten
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -76,7 +76,7 @@ Public Class clsMobil
                     PCPathSend = str_PathAdd(sPath, "Mobil")
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
 
         End Get
@@ -93,7 +93,7 @@ Public Class clsMobil
                     PCPathEmpf = str_PathAdd(sPath, "Firma")
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
 
         End Get
@@ -111,7 +111,7 @@ Public Class clsMobil
             Try
                 FTPUser = c_str(cPN.GetIni("Impex", "MobilPC_FTPBenutzer"))
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -133,7 +133,7 @@ Public Class clsMobil
             Try
                 FTPPassword = c_str(cPN.GetIni("Impex", "MobilPC_FTPPassword"))
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -145,7 +145,7 @@ Public Class clsMobil
                 FTPPort = 21
 
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -155,7 +155,7 @@ Public Class clsMobil
             Try
                 FTPPath = c_str(cPN.GetIni("Impex", "MobilPC_FTPDatenpfad"))
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -170,7 +170,7 @@ Public Class clsMobil
                     FTPPathSend = str_PathAdd(FTPPath, "Mobil", "/")
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -184,7 +184,7 @@ Public Class clsMobil
                     FTPPathEmpf = str_PathAdd(FTPPath, "Firma", "/")
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -197,7 +197,7 @@ Public Class clsMobil
                 ' nonzero, not for 1.
                 If c_int(cPN.GetIni("Impex", "MobilPC_PCType")) = 2 Then IsMobilPC = True
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -207,7 +207,7 @@ Public Class clsMobil
             Try
                 MobilPCNr = c_str(cPN.GetIni("Impex", "MobilPC_Nr"))
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -219,14 +219,14 @@ Public Class clsMobil
                 ' SendenEmpfangen.
                 IsCmdSendenEmpfangen = c_int(cPN.GetIni("Impex", "MobilPC_CmdEmpfangen")) <> 0
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
         Set(ByVal value As Boolean)
             Try
                 ret = cPN.SetIni("Impex", "MobilPC_CmdEmpfangen", value)
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Set
     End Property
@@ -275,7 +275,7 @@ Public Class clsMobil
             dbMB.Close()
 
         Catch ex As Exception
-            MsgBox(ex)
+            MsgErr(ex)
         End Try
     End Function
 

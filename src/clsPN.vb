@@ -26,7 +26,7 @@ Public Class clsPN
             Try
                 dbINI = _dbINI
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -35,7 +35,7 @@ Public Class clsPN
             Try
                 dbBlgEinst = _dbBlgEinst
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -45,7 +45,7 @@ Public Class clsPN
                 ' New appends "hwini.mdb" directly to this path.
                 PathApp = c_Path(af_GetIniItem("System", "Programmpfad"), "\")
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -57,7 +57,7 @@ Public Class clsPN
                 Dim DaInfo As DirectoryInfo = New DirectoryInfo("..")
                 PathTemp = DaInfo.FullName & "\Temp\"
             Catch ex As Exception
-                MsgBox(ex)
+                MsgErr(ex)
             End Try
         End Get
     End Property
@@ -67,21 +67,22 @@ Public Class clsPN
             s = sMeldung & vbLf & "(" & sFunction & ")"
             MsgBox(s, MsgBoxStyle.OkOnly, "Hinweis-Meldung")
         Catch ex As Exception
-            MsgBox(ex)
+            MsgErr(ex)
         End Try
 
     End Sub
 
     ''' <summary>
     ''' Updates the row if it exists and inserts it if not. The parameters keep quotes in the values
-    ''' out of the SQL. A Boolean passed as wert arrives as -1 or 0, which is why readers test for
-    ''' nonzero.
+    ''' out of the SQL. Text and numbers are stored as passed; a Boolean is stored as -1 or 0, which is
+    ''' why readers test for nonzero.
     ''' </summary>
-    Public Function SetIni(ByVal sGrp As String, ByVal sVar As String, ByVal wert As VariantType) ' Update Ini-Werte
+    Public Function SetIni(ByVal sGrp As String, ByVal sVar As String, ByVal wert As Object) ' Update Ini-Werte
         Dim dbKD As dao.Recordset
         Dim sSQL As String
         Dim qdKD As dao.QueryDef
         Try
+            If TypeOf wert Is Boolean Then wert = CInt(wert)
             ' Group and variable are limited to 255 characters by the parameter types.
             sSQL = "PARAMETERS pGrp Text ( 255 ), pVar Text ( 255 ); Select * From INI Where Grp = pGrp and Var = pVar;"
             qdKD = dbINI.CreateQueryDef("", sSQL)
@@ -170,7 +171,7 @@ Public Class clsPN
     ''' Returns the matching names joined by sTrennzeichen, for example "a.txt;b.txt". Returns
     ''' Nothing if the path is empty or missing.
     ''' </summary>
-    Public Function DirListe(ByVal sPath As String, ByVal sFilter As String, ByVal sTrennzeichen As String, Optional ByVal iCount As Integer = 0, Optional ByVal lAttribute As Long = 0) As String
+    Public Function DirListe(ByVal sPath As String, ByVal sFilter As String, ByVal sTrennzeichen As String, Optional ByRef iCount As Integer = 0, Optional ByVal lAttribute As Long = 0) As String
         ' iCount = Anzahl Elemente
         Dim iAnz As Integer
         Try

@@ -191,9 +191,8 @@ Public Class clsWS
     End Function
 
     Public Function getFirmaFile(ByVal sDateiname As String) As Boolean
-        ' One fixed temp file is reused for every download. Its folder must exist, or the write
-        ' fails and MsgErr reports it.
-        Dim sTempDatei As Object = "c:\pns2000\temp\temp123.zip"
+        ' One temp file in the temp folder is reused for every download.
+        Dim sTempDatei As Object = cPN.PathTemp & "temp123.zip"
         Try
 
             If Len(sDateiname) Then

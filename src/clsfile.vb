@@ -51,9 +51,9 @@ Public Class clsfile
         Try
             If System.IO.File.Exists(sOldName) Then
                 Dim sPath As String = GetPath(sNewName)
-                ' File.Move throws if the target exists, so any old target is removed first.
-                System.IO.File.Delete(sNewName)
-                System.IO.File.Move(sOldName, sNewName)
+                ' File.Move throws if the target exists, so an old target is replaced in one step, and
+                ' neither file is lost where that fails or both names are the same.
+                If System.IO.File.Exists(sNewName) Then System.IO.File.Replace(sOldName, sNewName, Nothing) Else System.IO.File.Move(sOldName, sNewName)
                 ' True becomes -1 as Integer; a missing source or an error returns 0.
                 Return True
             End If
@@ -144,7 +144,7 @@ Public Class clsfile
 
             'Get a unique name for the temp file
             sZipTemp = Guid.NewGuid.ToString
-            sZipfile = "D:\Temp\" & sZipTemp & ".zip"
+            sZipfile = cPN.PathTemp & sZipTemp & ".zip"
 
             ' Invalid base64 throws FormatException here, so the method returns False.
             btBase64Zip = System.Convert.FromBase64String(sBase64Zip)
@@ -167,10 +167,11 @@ Public Class clsfile
             Dim o As System.IO.StreamWriter
             ' CreateText overwrites any existing file.
             o = System.IO.File.CreateText(sFilename)
-            o.Write(s)
-            o.Close()
+            Using o
+                o.Write(s)
+            End Using
         Catch ex As Exception
-            MsgBox(ex)
+            MsgErr(ex)
         End Try
 
     End Sub
@@ -181,7 +182,7 @@ Public Class clsfile
             file_Read2Str = sReader.ReadToEnd.ToString
             sReader.Close()
         Catch ex As Exception
-            MsgBox(ex)
+            MsgErr(ex)
         End Try
     End Function
 End Class

@@ -55,12 +55,12 @@ Module modRechStr
 
     Public Function c_date(v) As Double
         Try
-            ' Input whose numeric value is 0, including text that is not a number, returns 0
-            ' without date parsing. Any failure also gives 0.
-            If c_dbl(v) = 0 Then
+            ' A number is taken as the date's serial value; a date or date text gives its serial
+            ' value, e.g. "2026-12-16" gives 46372. Anything else gives 0.
+            If IsNumeric(v) Then
                 c_date = c_dbl(v)
             Else
-                c_date = c_dbl(CDate(v))
+                c_date = CDate(v).ToOADate
             End If
 
         Catch ex As Exception
@@ -95,7 +95,7 @@ Module modRechStr
             i = InStr(1, sText, sTrennz, vbTextCompare)
             If i Then
                 af_txtTrennen = Left(sText, i - 1)
-                sText = Right(sText, Len(sText) - i)
+                sText = Right(sText, Len(sText) - i - Len(sTrennz) + 1)
             Else
                 af_txtTrennen = sText
                 sText = ""
@@ -123,7 +123,7 @@ Module modRechStr
     ''' Dir() without arguments continues the search started here, so no other Dir search may run in
     ''' between. An empty sPath returns Nothing.
     ''' </summary>
-    Public Function DirListe(ByVal sPath As String, ByVal sFilter As String, ByVal sTrennzeichen As String, Optional iCount As Integer = 0, Optional lAttribute As Integer = 0) As String
+    Public Function DirListe(ByVal sPath As String, ByVal sFilter As String, ByVal sTrennzeichen As String, Optional ByRef iCount As Integer = 0, Optional lAttribute As Integer = 0) As String
         Dim sFile As String
         Dim i As Integer
 

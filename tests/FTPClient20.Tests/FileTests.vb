@@ -22,7 +22,7 @@ Public Class FileTests
     <Fact>
     Public Sub file_writeFromBase64Zip_UnpacksNextToTheNamedFile()
         Dim sTarget As String = Data & "\Mobil\a.xml"
-        Assert.True(cFile.file_writeFromBase64Zip(sTarget, Convert.ToBase64String(cFile.GetZip(sSource))))
+        Assert.Empty(MsgBoxes(Sub() Assert.True(cFile.file_writeFromBase64Zip(sTarget, Convert.ToBase64String(cFile.GetZip(sSource))))))
         Assert.Equal("<a>1</a>", File.ReadAllText(sTarget))
     End Sub
 
@@ -41,6 +41,8 @@ Public Class FileTests
         Assert.Equal(-1, cFile.Rename(sSource, sTarget))
         Assert.Equal("<a>1</a>", File.ReadAllText(sTarget))
         Assert.Equal(0, cFile.Rename(sSource, sTarget))
+        Assert.Empty(MsgBoxes(Sub() Assert.Equal(-1, cFile.Rename(sTarget, sTarget))))
+        Assert.Equal("<a>1</a>", File.ReadAllText(sTarget))
         Assert.Equal(-1, cFile.Delete(sTarget))
         Assert.False(File.Exists(sTarget))
         Assert.Equal(0, cFile.Delete(sTarget))
@@ -64,5 +66,12 @@ Public Class FileTests
         cFile.file_write(sFile, "erster Text")
         cFile.file_write(sFile, "zweiter")
         Assert.Equal("zweiter", cFile.file_Read2Str(sFile))
+    End Sub
+
+    <Fact>
+    Public Sub file_writeAndfile_Read2Str_ShowTheErrorWhereThePathIsMissing()
+        Dim sFile As String = Path.Combine(Data, "fehlt", "t.txt")
+        Assert.Single(MsgBoxes(Sub() cFile.file_write(sFile, "Text")))
+        Assert.Single(MsgBoxes(Sub() Assert.Null(cFile.file_Read2Str(sFile))))
     End Sub
 End Class

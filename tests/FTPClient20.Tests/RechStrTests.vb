@@ -13,6 +13,8 @@ Public Class RechStrTests
         Assert.Equal(1.5, c_dbl("1.5"))
         Assert.Equal(0.0, c_dbl("abc"))
         Assert.Equal(0.0, c_date("abc"))
+        Assert.Equal(New Date(2026, 12, 16).ToOADate, c_date("2026-12-16"))
+        Assert.Equal(46372.0, c_date(46372))
         Assert.True(c_bool("True"))
         Assert.True(c_bool("-1"))
         Assert.False(c_bool("0"))
@@ -77,6 +79,9 @@ Public Class RechStrTests
             Array.Sort(asNames)
             Assert.Equal({"a.txt", "b.txt"}, asNames)
         Next
+        Dim iCount As Integer
+        modRechStr.DirListe(sDir, "*.*", ";", iCount)
+        Assert.Equal(2, iCount)
     End Sub
 
     <Fact>

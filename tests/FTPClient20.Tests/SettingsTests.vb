@@ -13,6 +13,8 @@ Public Class SettingsTests
         Assert.Equal("7", cPN.GetIni("Test", "Zahl"))
         Assert.Single(Sql(Path.Combine(Work, "hwini.mdb"), "SELECT * FROM INI WHERE Grp = 'Test'"))
         Assert.Null(cPN.GetIni("Test", "Fehlt"))
+        Assert.Empty(MsgBoxes(Sub() cPN.SetIni("Test", "Pfad", "C:\daten")))
+        Assert.Equal("C:\daten", cPN.GetIni("Test", "Pfad"))
     End Sub
 
     <Fact>
@@ -78,6 +80,12 @@ Public Class SettingsTests
         Dim rows As List(Of Object()) = Status()
         Assert.Equal(New Object() {"Buo_Pos", 5L, 12L, "Gesendet", "mob_12_Buo_Pos_5.xml"}, rows(0))
         Assert.Equal(New Object() {"Auftrag", 7L, 0L, "Empfangen", "Auftrag_7.xml"}, rows(1))
+        Sql(Path.Combine(Root, "db", "BlgEinst.mdb"), "ALTER TABLE Mobilstatus RENAME TO Alt")
+        Try
+            Assert.Single(MsgBoxes(Sub() cMobil.Status_Add("Gesendet", "Auftrag_8.xml")))
+        Finally
+            Sql(Path.Combine(Root, "db", "BlgEinst.mdb"), "ALTER TABLE Alt RENAME TO Mobilstatus")
+        End Try
     End Sub
 
     <Fact>

@@ -22,7 +22,7 @@ Friend Module TestEnv
     ''' </summary>
     Public Sub Reset()
         If Not ready Then
-            For Each sDir As String In {"work/c:/pns2000/temp", "work/D:/Temp", "db"}
+            For Each sDir As String In {"work", "db"}
                 Directory.CreateDirectory(Path.Combine(Root, sDir))
             Next
             File.WriteAllText(Path.Combine(Work, "hw2000.ini"), "[System]" & vbLf & "Programmpfad=" & Work & vbLf & "Datenpfad=" & Path.Combine(Root, "daten") & vbLf &
