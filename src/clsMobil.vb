@@ -11,12 +11,6 @@ Imports System.IO
 ''' </summary>
 Public Class clsMobil
 
-    ''' <summary>
-    ''' Holds return values that are not used further, from SetIni and from skipping the "mob" part
-    ''' of a file name.
-    ''' </summary>
-    Private ret As Object
-
 #Region "Property's"
     '----------------------------------------------------------------------
     Public ReadOnly Property PCPath() As String
@@ -39,7 +33,7 @@ Public Class clsMobil
         End Get
         Set(ByVal value As Boolean)
             Try
-                ret = cPN.SetIni("Impex", "MobilPC_eventGesendetEmpfangen", value)
+                cPN.SetIni("Impex", "MobilPC_eventGesendetEmpfangen", value)
             Catch ex As Exception
                 MsgErr(ex)
             End Try
@@ -224,7 +218,7 @@ Public Class clsMobil
         End Get
         Set(ByVal value As Boolean)
             Try
-                ret = cPN.SetIni("Impex", "MobilPC_CmdEmpfangen", value)
+                cPN.SetIni("Impex", "MobilPC_CmdEmpfangen", value)
             Catch ex As Exception
                 MsgErr(ex)
             End Try
@@ -249,7 +243,7 @@ Public Class clsMobil
             ' Option Compare Text makes "mob_" and "Buo" match in any case. Without the prefix,
             ' MitArbNr is stored as 0.
             If Left(sDateiName, 4) = "mob_" Then
-                ret = af_txtTrennen(sDateiName, "_")
+                af_txtTrennen(sDateiName, "_")
                 iMitarb = c_int(af_txtTrennen(sDateiName, "_"))
                 '1146312_Prot_1.rtf'
             End If

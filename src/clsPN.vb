@@ -15,7 +15,6 @@ Public Class clsPN
     Public Const dbOpenDynaset As Integer = dao.RecordsetTypeEnum.dbOpenDynaset
     Private _dbINI As dao.Database
     Private _dbBlgEinst As dao.Database
-    Private ret As Object
 
     <DllImport("kernel32.dll", EntryPoint:="GetPrivateProfileString", SetLastError:=True)> _
     Private Shared Function GetPrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer

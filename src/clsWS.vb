@@ -348,7 +348,7 @@ Public Class clsWS
 
                 Do While Not r.EOF
                     ' A null MitArbNr becomes 0 through c_int.
-                    ret = getMobilFiles(c_int(r.Fields("MitArbNr").Value))
+                    getMobilFiles(c_int(r.Fields("MitArbNr").Value))
                     r.MoveNext()
                 Loop
                 r.Close()

@@ -1,7 +1,6 @@
 Option Compare Text
 
 Public Class clsfile
-    Dim ret
     Dim cPN As New clsPN
     Function GetZip(sFilename As String) As Byte()
         Try

@@ -2,7 +2,6 @@ Option Compare Text
 
 Module modRechStr
     Public sMsg As String
-    Public ret
     ''' <summary>
     ''' Win32 file attribute bits. They combine with Or and are tested with Flag_IsSet.
     ''' </summary>
@@ -170,7 +169,6 @@ Module modRechStr
                 If lw_IsExist(sPath) Then path_IsExist = True
             End If
             If path_IsExist Then
-                ret = Dir(sPath, vbDirectory)
                 If Len(Dir(sPath, vbDirectory)) Then
                     path_IsExist = True
                 Else
@@ -193,7 +191,7 @@ Module modRechStr
                 sLW = Left(sLW, 1) & ":\"
                 lTextID = 1024
                 rt = Space(lTextID)
-                ret = wa32_GetLogicalDriveStrings(lTextID, rt)
+                wa32_GetLogicalDriveStrings(lTextID, rt)
                 If InStr(rt, sLW, vbTextCompare) Then
                     lw_IsExist = True
                 Else
