@@ -102,7 +102,7 @@ Public Class clsWS
                     i += 1
                 End If
             Next
-            modAllg.Verlauf(CStr(i) & " Datei(en) abgerufen", Nothing, Nothing)
+            modAllg.Verlauf(i & " Datei(en) abgerufen", Nothing, Nothing)
 
         Catch ex As Exception
             MsgErr(ex)
@@ -130,7 +130,7 @@ Public Class clsWS
                     modAllg.Verlauf(sDatei, i, iMax)
                 End If
             Next
-            modAllg.Verlauf(CStr(i) & " Datei(en) abgerufen", Nothing, Nothing)
+            modAllg.Verlauf(i & " Datei(en) abgerufen", Nothing, Nothing)
 
         Catch ex As Exception
             MsgErr(ex)
@@ -140,9 +140,7 @@ Public Class clsWS
 
     Public Function getFirmaFileList() As String()
         Try
-
-            Dim asFiles() As String
-            Dim resp As New org.pn_software.www.clsFilelistResponse
+            Dim resp As clsFilelistResponse
 
             ' Without a configured URL the proxy keeps its built-in address.
             If Len(Url) Then ws.Url = Url
@@ -155,9 +153,7 @@ Public Class clsWS
 
             Else
 
-                asFiles = Split(resp.Filelist, ";")
-
-                Return asFiles
+                Return Split(resp.Filelist, ";")
             End If
 
         Catch ex As Exception
@@ -167,9 +163,7 @@ Public Class clsWS
 
     Public Function getMobilFileList(ByVal iMitarbNr As Integer) As String()
         Try
-
-            Dim asFiles() As String
-            Dim resp As New org.pn_software.www.clsFilelistResponse
+            Dim resp As clsFilelistResponse
 
             If Len(Url) Then ws.Url = Url
 
@@ -180,9 +174,7 @@ Public Class clsWS
 
             Else
 
-                asFiles = Split(resp.Filelist, ";")
-
-                Return asFiles
+                Return Split(resp.Filelist, ";")
             End If
 
         Catch ex As Exception
@@ -192,15 +184,15 @@ Public Class clsWS
 
     Public Function getFirmaFile(ByVal sDateiname As String) As Boolean
         ' One temp file in the temp folder is reused for every download.
-        Dim sTempDatei As Object = cPN.PathTemp & "temp123.zip"
+        Dim sTempDatei As String = cPN.PathTemp & "temp123.zip"
         Try
 
             If Len(sDateiname) Then
                 ' Checked before the download, so a name outside the folder costs no transfer and
                 ' is never written.
                 If Not IstImOrdner(cMobil.PCPathEmpf, sDateiname) Then Exit Function
-                Dim resp As New org.pn_software.www.clsFileResponse
-                Dim oErr As New org.pn_software.www.clsErr
+                Dim resp As clsFileResponse
+                Dim oErr As clsErr
 
                 If Len(Url) Then ws.Url = Url
 
@@ -237,11 +229,11 @@ Public Class clsWS
     Public Function getMobilFile(ByVal sDateiname As String) As Boolean
         Try
             ' Uses its own temp name, apart from the fixed file used for company downloads.
-            Dim sTempDatei As Object = cPN.PathTemp & "GetmobilFile.zip"
+            Dim sTempDatei As String = cPN.PathTemp & "GetmobilFile.zip"
             If Len(sDateiname) Then
                 If Not IstImOrdner(cMobil.PCPathEmpf, sDateiname) Then Exit Function
-                Dim resp As New org.pn_software.www.clsFileResponse
-                Dim oErr As New org.pn_software.www.clsErr
+                Dim resp As clsFileResponse
+                Dim oErr As clsErr
 
                 If Len(Url) Then ws.Url = Url
 
@@ -275,9 +267,10 @@ Public Class clsWS
 
     Public Function PutMobilFile(ByVal sDateiname As String) As Boolean
         Try
-            Dim oErr As New org.pn_software.www.clsErr
-            ' The service receives the inverse of IsMobilPC as the text "True" or "False".
-            Dim MobilPC As Object = (Not cMobil.IsMobilPC).ToString
+            Dim oErr As clsErr
+            ' The service receives the inverse of the Integer IsMobilPC as text: "-1" from an office
+            ' PC, "0" from a mobile PC.
+            Dim MobilPC As String = (Not cMobil.IsMobilPC).ToString
             Dim sFileZip As String
             Dim sFile As String
             Dim sPathBak As String
@@ -315,8 +308,7 @@ Public Class clsWS
 
             ' The file list is taken once before the loop, so moving sent files to bak does not
             ' disturb it.
-            Dim aryFi As Object() = di.GetFiles("*.*")
-            Dim aryList As Object() = New String(aryFi.Length - 1) {}
+            Dim aryFi As IO.FileInfo() = di.GetFiles("*.*")
 
             iMax = aryFi.Length
             Verlauf("Dateien senden", 0, 0)
@@ -327,7 +319,7 @@ Public Class clsWS
                     cMobil.Status_Add("Gesendet", aryFi(iFile).Name)
                 End If
             Next
-            Verlauf(CStr(i) & " Datei(en) gesendet", 0, 0)
+            Verlauf(i & " Datei(en) gesendet", 0, 0)
         Catch ex As Exception
             MsgErr(ex)
         End Try
