@@ -247,11 +247,11 @@ Public Class clsMobil
                 iMitarb = c_int(af_txtTrennen(sDateiName, "_"))
                 '1146312_Prot_1.rtf'
             End If
-            sTableName = c_str(af_txtTrennen(sDateiName, "_"))
+            sTableName = af_txtTrennen(sDateiName, "_")
             ' "Buo" table names take two parts, for example "Buo_Pos", so one more part is read
             ' before the key.
             If sTableName = "Buo" Then
-                sTableName = sTableName & "_" & c_str(af_txtTrennen(sDateiName, "_"))
+                sTableName = sTableName & "_" & af_txtTrennen(sDateiName, "_")
             End If
             iKeyID = c_int(af_txtTrennen(sDateiName, "."))
 

@@ -5,10 +5,8 @@ Public Class clsfile
     Function GetZip(sFilename As String) As Byte()
         Try
             Dim result As Byte()
-            Dim sUniqueName As String
             ' A GUID name keeps concurrent calls from sharing a temp zip.
-            sUniqueName = Guid.NewGuid.ToString
-            Dim sZipfile As String = cPN.PathTemp & sUniqueName & ".zip"
+            Dim sZipfile As String = cPN.PathTemp & Guid.NewGuid.ToString & ".zip"
             If sevZip.Zip(sFilename, sZipfile) Then
                 result = System.IO.File.ReadAllBytes(sZipfile)
             Else
@@ -49,7 +47,6 @@ Public Class clsfile
     Function Rename(sOldName As String, sNewName As String) As Integer
         Try
             If System.IO.File.Exists(sOldName) Then
-                Dim sPath As String = GetPath(sNewName)
                 ' File.Move throws if the target exists, so an old target is replaced in one step, and
                 ' neither file is lost where that fails or both names are the same.
                 If System.IO.File.Exists(sNewName) Then System.IO.File.Replace(sOldName, sNewName, Nothing) Else System.IO.File.Move(sOldName, sNewName)
@@ -139,11 +136,9 @@ Public Class clsfile
         Try
             Dim btBase64Zip() As Byte
             Dim sZipfile As String
-            Dim sZipTemp As String
 
             'Get a unique name for the temp file
-            sZipTemp = Guid.NewGuid.ToString
-            sZipfile = cPN.PathTemp & sZipTemp & ".zip"
+            sZipfile = cPN.PathTemp & Guid.NewGuid.ToString & ".zip"
 
             ' Invalid base64 throws FormatException here, so the method returns False.
             btBase64Zip = System.Convert.FromBase64String(sBase64Zip)
@@ -178,7 +173,7 @@ Public Class clsfile
         Try
             Dim sReader As System.IO.StreamReader
             sReader = System.IO.File.OpenText(sFilename)
-            file_Read2Str = sReader.ReadToEnd.ToString
+            file_Read2Str = sReader.ReadToEnd
             sReader.Close()
         Catch ex As Exception
             MsgErr(ex)
