@@ -30,7 +30,7 @@ Friend Module DartSampleUtils
                     stream = New System.IO.FileStream(Filename, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite)
                     Using stream
                         stream.Seek(0, System.IO.SeekOrigin.End)
-                        stream.Write(System.Text.Encoding.Default.GetBytes(Item.ToCharArray), 0, System.Text.Encoding.Default.GetByteCount(Item.ToCharArray))
+                        stream.Write(System.Text.Encoding.Default.GetBytes(Item), 0, System.Text.Encoding.Default.GetByteCount(Item))
                     End Using
 
                     tries = 0
@@ -160,9 +160,9 @@ Friend Module DartSampleUtils
                 Exit Function
             End If
 
-            ' Ticks are 100 ns units, so 10,000,000 make one second. For example, 5,000,000 bytes
-            ' over 50,000,000 ticks (5 s) gives a Rate of 1,000,000 per second.
-            Rate = CType(Count * 10000000 / ElapsedTime, Long)
+            ' Ticks are 100 ns units. For example, 5,000,000 bytes over 50,000,000 ticks (5 s) gives
+            ' a Rate of 1,000,000 per second.
+            Rate = CType(Count * TimeSpan.TicksPerSecond / ElapsedTime, Long)
             If Rate < 1 Then
                 GetTimeRemaining = ""
                 Exit Function
@@ -216,7 +216,7 @@ Friend Module DartSampleUtils
             ElapsedTime = Now.Ticks - StartTime
             Rate = 0
             If ElapsedTime > 0 Then
-                Rate = CType(Count * 10000000 / ElapsedTime, Long)
+                Rate = CType(Count * TimeSpan.TicksPerSecond / ElapsedTime, Long)
             End If
             If Rate > 0 Then
                 ' 2^20 is 1,048,576. Below that and above 1000, the rate is divided by 1024, so
