@@ -53,8 +53,8 @@ Public Class clsPN
             Try
                 ' ".." is taken relative to the working directory, not the program folder. For
                 ' example, C:\App\Bin gives C:\App\Temp\.
-                Dim DaInfo As DirectoryInfo = New DirectoryInfo("..")
-                PathTemp = DaInfo.FullName & "\Temp\"
+                Dim DirInfo As DirectoryInfo = New DirectoryInfo("..")
+                PathTemp = DirInfo.FullName & "\Temp\"
             Catch ex As Exception
                 MsgErr(ex)
             End Try
@@ -145,8 +145,8 @@ Public Class clsPN
     Public Function af_GetIniItem(ByVal section As String, ByVal key As String) As String
         Try
             ' Changing the working directory changes which hw2000.ini is read.
-            Dim DaInfo As DirectoryInfo = New DirectoryInfo(".")
-            Dim PathCurr As String = DaInfo.FullName & "\" ' Pfad der Anwendung
+            Dim DirInfo As DirectoryInfo = New DirectoryInfo(".")
+            Dim PathCurr As String = DirInfo.FullName & "\" ' Pfad der Anwendung
             af_GetIniItem = wac_GetPrivateProfileString(section, key, PathCurr & "hw2000.ini")
         Catch ex As Exception
             MsgErr(ex)

@@ -150,7 +150,6 @@ Module modRechStr
     ''' </summary>
     Function c_Path(ByVal sPath As String, Optional ByVal sSlash As String = "\") As String
         Try
-            sPath = c_str(sPath)
             If Len(sPath) Then
                 If Right(sPath, 1) <> sSlash Then sPath = sPath & sSlash
             End If
@@ -184,15 +183,15 @@ Module modRechStr
     ''' like "C:\" separated by null characters. Returns True (-1) or 0, and empty input returns 0.
     ''' </summary>
     Function lw_IsExist(ByVal sLW As String) As Integer
-        Dim rt As String
-        Dim lTextID As Integer
+        Dim sLaufwerke As String
+        Dim lBufferLength As Integer
         Try
             If Len(sLW) Then
                 sLW = Left(sLW, 1) & ":\"
-                lTextID = 1024
-                rt = Space(lTextID)
-                wa32_GetLogicalDriveStrings(lTextID, rt)
-                If InStr(rt, sLW, vbTextCompare) Then
+                lBufferLength = 1024
+                sLaufwerke = Space(lBufferLength)
+                wa32_GetLogicalDriveStrings(lBufferLength, sLaufwerke)
+                If InStr(sLaufwerke, sLW, vbTextCompare) Then
                     lw_IsExist = True
                 Else
                     lw_IsExist = 0
