@@ -154,13 +154,12 @@ Public Class clsPN
 
     End Function
     Public Function wac_GetPrivateProfileString(ByVal sSection As String, ByVal sKey As String, ByVal sFilename As String) As String
-        Dim lResult As Integer          ' Anzahl Zeichen im Returnstring
         Dim sReturn As StringBuilder    ' Returnstring        
 
         Try
             ' Values longer than the 255-character buffer are cut off. A missing key gives "".
             sReturn = New StringBuilder(255)
-            lResult = GetPrivateProfileString(sSection, sKey, "", sReturn, sReturn.Capacity, sFilename)
+            GetPrivateProfileString(sSection, sKey, "", sReturn, sReturn.Capacity, sFilename)
             wac_GetPrivateProfileString = sReturn.ToString
         Catch ex As Exception
             MsgErr(ex)

@@ -80,7 +80,7 @@ Public Class clsWS
         End Try
     End Function
 
-    Public Function getfirmaFiles() As Boolean
+    Public Function getFirmaFiles() As Boolean
         Try
             Dim i As Integer
             Dim iMax As Integer
@@ -345,7 +345,7 @@ Public Class clsWS
                 Loop
                 r.Close()
             Else
-                getfirmaFiles()
+                getFirmaFiles()
 
             End If
 
