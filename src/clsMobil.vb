@@ -243,7 +243,7 @@ Public Class clsMobil
             ' Option Compare Text makes "mob_" and "Buo" match in any case. Without the prefix,
             ' MitArbNr is stored as 0.
             If Left(sDateiName, 4) = "mob_" Then
-                af_txtTrennen(sDateiName, "_")
+                af_txtTrennen(sDateiName, "_") ' drops "mob"
                 iMitarb = c_int(af_txtTrennen(sDateiName, "_"))
                 '1146312_Prot_1.rtf'
             End If
